@@ -141,7 +141,7 @@ Module DuplicateFile
         Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(file, Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.SendToRecycleBin)
     End Sub
 
-    Private Function SpaceThousands(ByVal valu As Long) As String
+    Friend Function SpaceThousands(ByVal valu As Long) As String
         ' Passing False for useUserOverride keeps the user's regional settings out, so 1234567
         ' always becomes "1 234 567".
         Dim nfi As NumberFormatInfo = (New CultureInfo("en-US", False)).NumberFormat

@@ -59,13 +59,13 @@ Partial Class FindDuplicateFile
         Me.ClientSize = New System.Drawing.Size(282, 472)
         Me.Controls.Add(Me.TreeViewExplorer1)
         Me.Controls.Add(Me.ToolStrip1)
-        Me.DockAreas = CType((((Jalribex.UI.Docking.DockAreas.DockLeft Or Jalribex.UI.Docking.DockAreas.DockRight) _
-                    Or Jalribex.UI.Docking.DockAreas.DockTop) _
-                    Or Jalribex.UI.Docking.DockAreas.DockBottom), Jalribex.UI.Docking.DockAreas)
+        Me.DockAreas = CType((((WeifenLuo.WinFormsUI.Docking.DockAreas.DockLeft Or WeifenLuo.WinFormsUI.Docking.DockAreas.DockRight) _
+                    Or WeifenLuo.WinFormsUI.Docking.DockAreas.DockTop) _
+                    Or WeifenLuo.WinFormsUI.Docking.DockAreas.DockBottom), WeifenLuo.WinFormsUI.Docking.DockAreas)
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.HideOnClose = True
         Me.Name = "FindDuplicateFile"
-        Me.ShowHint = Jalribex.UI.Docking.DockState.DockRight
+        Me.ShowHint = WeifenLuo.WinFormsUI.Docking.DockState.DockRight
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.TabText = "Duplicate Files Finder"
         Me.Text = "Duplicate Files Finder"

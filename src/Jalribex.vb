@@ -583,3 +583,17 @@ Public Class ScriptInterface
     End Sub
 
 End Class
+
+''' <summary>
+''' The kind of problem a project is marked with; nothing sets one yet.
+''' </summary>
+Public Enum ProblemTypes
+    None
+End Enum
+
+''' <summary>
+''' The kind of document a file holds; nothing sets one yet.
+''' </summary>
+Public Enum DocTypes
+    None
+End Enum

@@ -33,6 +33,13 @@ Module Jalribex_global
     Public NTargtMaxNoOfFile As Integer
     Public NRepatedCodeTextBlocks As Integer
     Public RepatedCodeTextBlocks() As TypeRepatedCodeTextBlocks
+    ''' <summary>
+    ''' A repeated block: its text, and each place it stands as "file,start,end".
+    ''' </summary>
+    Public Structure TypeRepatedCodeTextBlocks
+        Dim TextStream As String
+        Dim StreamLocation As System.Collections.Specialized.StringCollection
+    End Structure
     Public StreamFiles As FileCollection
 
     Public Classes() As ClsClasses
@@ -96,7 +103,11 @@ Module Jalribex_global
 
     'Verify Visual studio.net Solution version
     Public Sub VerifyVersion(ByVal version As Double)
-
+        ' GetVersion gives 0 when the header holds no "Format Version" line; any version found is
+        ' accepted.
+        If version = 0 Then
+            Err.Raise(vbObjectError + 1, "VerifyVersion", "The file is not a Visual Studio solution: no Format Version header was found.")
+        End If
     End Sub
 
     Public Function GetVersion(ByVal FileName As String) As Double
@@ -785,37 +796,12 @@ RFerror:
 
     'get all the files from the directory
     Public Sub AddFilesFromDirectory(ByVal m_Directory As String)
-        Dim blnFind As Boolean
-        Dim tmpStr, msg, StrExtensions As String
-        Dim NewFile As ClsFiles
+        Dim msg As String
         On Error GoTo RFerror
 
         ' Only files directly in this folder are read; subfolders are not searched.
         For Each tt As String In System.IO.Directory.GetFiles(m_Directory)
-            blnFind = False
-            tmpStr = LCase(tt)
-            StrExtensions = LCase(StrFileExtensions & ";")
-            ' A ";" is appended to both sides so that an extension matches only a whole list
-            ' entry. For example, ".c;" is not found in ".cs;.vb;".
-            If StrExtensions.Contains(Path.GetExtension(tmpStr) & ";") Then
-                ' Designer files are added only when BlnIncludeDesignerFile is set.
-                If tmpStr.EndsWith(".designer.vb") Or tmpStr.EndsWith(".designer.cs") Then
-                    blnFind = BlnIncludeDesignerFile
-                Else
-                    blnFind = True
-                End If
-            End If
-
-            If blnFind Then
-                NewFile = New ClsFiles
-                NewFile.Name = tt
-                NewFile.FileName = Path.GetFileName(NewFile.Name)
-                NewFile.Text = NewFile.FileName
-                NewFile.FilePath = Path.GetDirectoryName(NewFile.Name)
-
-                NewFile.FindDuplicatCode = True
-                StreamFiles.Add(NewFile)
-            End If
+            AddFile(tt)
             ' With an empty list this passes -1, which only checks for cancel.
             If UpdateCounters(StreamFiles.Count - 1) Then Exit Sub
         Next
@@ -823,6 +809,37 @@ RFerror:
 RFerror:
         Call JalribexError()
 
+    End Sub
+
+    'add one file to StreamFiles when its extension is in the list
+    Public Sub AddFile(ByVal tt As String)
+        Dim blnFind As Boolean
+        Dim tmpStr, StrExtensions As String
+        Dim NewFile As ClsFiles
+        blnFind = False
+        tmpStr = LCase(tt)
+        StrExtensions = LCase(StrFileExtensions & ";")
+        ' A ";" is appended to both sides so that an extension matches only a whole list
+        ' entry. For example, ".c;" is not found in ".cs;.vb;".
+        If StrExtensions.Contains(Path.GetExtension(tmpStr) & ";") Then
+            ' Designer files are added only when BlnIncludeDesignerFile is set.
+            If tmpStr.EndsWith(".designer.vb") Or tmpStr.EndsWith(".designer.cs") Then
+                blnFind = BlnIncludeDesignerFile
+            Else
+                blnFind = True
+            End If
+        End If
+
+        If blnFind Then
+            NewFile = New ClsFiles
+            NewFile.Name = tt
+            NewFile.FileName = Path.GetFileName(NewFile.Name)
+            NewFile.Text = NewFile.FileName
+            NewFile.FilePath = Path.GetDirectoryName(NewFile.Name)
+
+            NewFile.FindDuplicatCode = True
+            StreamFiles.Add(NewFile)
+        End If
     End Sub
 
     Public Function TrunC(ByVal text As String, ByVal nMX As Integer) As String

@@ -69,15 +69,15 @@ Partial Class OutputWindow
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.ClientSize = New System.Drawing.Size(973, 291)
         Me.Controls.Add(Me.ListView1)
-        Me.DockAreas = CType((((Jalribex.UI.Docking.DockAreas.DockLeft Or Jalribex.UI.Docking.DockAreas.DockRight) _
-                        Or Jalribex.UI.Docking.DockAreas.DockTop) _
-                        Or Jalribex.UI.Docking.DockAreas.DockBottom), Jalribex.UI.Docking.DockAreas)
+        Me.DockAreas = CType((((WeifenLuo.WinFormsUI.Docking.DockAreas.DockLeft Or WeifenLuo.WinFormsUI.Docking.DockAreas.DockRight) _
+                        Or WeifenLuo.WinFormsUI.Docking.DockAreas.DockTop) _
+                        Or WeifenLuo.WinFormsUI.Docking.DockAreas.DockBottom), WeifenLuo.WinFormsUI.Docking.DockAreas)
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.HideOnClose = True
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "OutputWindow"
         Me.Padding = New System.Windows.Forms.Padding(0, 2, 0, 2)
-        Me.ShowHint = Jalribex.UI.Docking.DockState.DockBottomAutoHide
+        Me.ShowHint = WeifenLuo.WinFormsUI.Docking.DockState.DockBottomAutoHide
         Me.TabText = "Output"
         Me.Text = "Output"
         Me.ResumeLayout(False)

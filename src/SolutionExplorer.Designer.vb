@@ -57,15 +57,15 @@ Partial Class SolutionExplorer
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0F, 13.0F)
         Me.ClientSize = New System.Drawing.Size(245, 322)
         Me.Controls.Add(Me.treeView1)
-        Me.DockAreas = (CType((((Jalribex.UI.Docking.DockAreas.DockLeft Or Jalribex.UI.Docking.DockAreas.DockRight) _
-            Or Jalribex.UI.Docking.DockAreas.DockTop) _
-            Or Jalribex.UI.Docking.DockAreas.DockBottom), Jalribex.UI.Docking.DockAreas))
+        Me.DockAreas = (CType((((WeifenLuo.WinFormsUI.Docking.DockAreas.DockLeft Or WeifenLuo.WinFormsUI.Docking.DockAreas.DockRight) _
+            Or WeifenLuo.WinFormsUI.Docking.DockAreas.DockTop) _
+            Or WeifenLuo.WinFormsUI.Docking.DockAreas.DockBottom), WeifenLuo.WinFormsUI.Docking.DockAreas))
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.HideOnClose = True
         Me.Icon = DirectCast(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "SolutionExplorer"
         Me.Padding = New System.Windows.Forms.Padding(0, 24, 0, 1)
-        Me.ShowHint = Jalribex.UI.Docking.DockState.DockRight
+        Me.ShowHint = WeifenLuo.WinFormsUI.Docking.DockState.DockRight
         Me.TabText = "Solution Explorer"
         Me.Text = "Solution Explorer"
         Me.ResumeLayout(False)

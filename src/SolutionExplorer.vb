@@ -64,11 +64,11 @@ Err_Renamed:
                 If treeView1.SelectedNode.Name = theFile.Name Then
                     Dim Cnt As Boolean = True
 
-                    For Each itm As Jalribex.UI.Docking.IDockContent In DockPanel.DocumentsToArray()
+                    For Each itm As WeifenLuo.WinFormsUI.Docking.IDockContent In DockPanel.DocumentsToArray()
                         ' Open documents are matched by short file name, so an open file is
                         ' activated instead of opened twice, and a file named like an open one
                         ' only activates that one.
-                        If CType(itm, Jalribex.UI.Docking.DockContent).FileName = theFile.FileName Then
+                        If CType(itm, code_viewer).FileName = theFile.FileName Then
 
                             If itm.DockHandler.IsActivated = False Then
                                 itm.DockHandler.Activate()
@@ -166,8 +166,15 @@ Err_Renamed:
             ShowTabPageContextMenu(New Point(e.X, e.Y))
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the main menu's solution commands at the position, running the same handlers.
+    ''' </summary>
     Friend Sub ShowTabPageContextMenu(ByVal position As Point)
-
-
+        Dim menu As New ContextMenuStrip
+        For Each source As ToolStripMenuItem In New ToolStripMenuItem() {MDIJalribex.mnuAddProject, MDIJalribex.mnuAddFolder, MDIJalribex.MnuAddFile, MDIJalribex.MnuFileList, MDIJalribex.MnuFindDuplicateCode, MDIJalribex.mnuCloseSolution}
+            Dim command As ToolStripMenuItem = source
+            menu.Items.Add(command.Text, command.Image, Sub(sender As Object, e As EventArgs) command.PerformClick()).Enabled = command.Enabled
+        Next
+        menu.Show(treeView1, position)
     End Sub
 End Class
