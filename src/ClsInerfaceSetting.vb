@@ -192,11 +192,12 @@ Handler:
                     RecentFile(i) = RecentFile(i)
                 Else
                     newname = RecentFile(i)
-                    ' Scans backwards for the last backslash. A long path with no backslash makes
-                    ' Mid's start 0, which raises and ends in the handler with every entry hidden.
+                    ' Scans backwards for the last backslash, or the platform's separator. A long
+                    ' path with neither makes Mid's start 0, which raises and ends in the handler
+                    ' with every entry hidden.
                     For j = 1 To Len(newname)
                         Str2 = Mid(newname, Len(newname) - j + 1, 1)
-                        If Str2 = "\" Then
+                        If Str2 = "\" Or Str2 = IO.Path.DirectorySeparatorChar Then
                             Exit For
                         End If
                     Next j

@@ -524,6 +524,7 @@ Public Class ClsFiles
             If strFullLine.Trim <> "" Then
                 If BlnIncludeComments Then
                     CodeOnlyStream.Add(strFullLine.Trim)
+                    CodeOnlyLineNo.Add(iSpan)
                 Else
 
                     ' Depends on CodeHighlight marking comments with exactly the green span in

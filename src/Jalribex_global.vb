@@ -274,7 +274,7 @@ Module Jalribex_global
 
                 'Prepare the stream hash code
                 'Compare the blocks inside the same stream.
-                For CLine = 0 To StreamFiles(Currentfile).CodeOnlyStream.Count - 1 - NLinesInBlockText
+                For CLine = 0 To StreamFiles(Currentfile).CodeOnlyStream.Count - NLinesInBlockText
                     tt = ""
                     For CLineCount = 0 To NLinesInBlockText - 1
                         tt = tt + StreamFiles(Currentfile).CodeOnlyStream(CLine + CLineCount)
@@ -385,13 +385,13 @@ RFerror:
 
         On Error GoTo RFerror
         'compare streams
-        For CCodeBlock1 = 0 To CodeOnlyStream.Count - 1 - NLinesInBlockText
+        For CCodeBlock1 = 0 To CodeOnlyStream.Count - NLinesInBlockText
 
-            'Initial the tStart1
-            tStart1 = 0
+            'Initial the tStart1 before the first line, so a run may start at line 0
+            tStart1 = -1
 
             'Compare Stream with all the following streams
-            For CCodeBlock2 = 0 To CodeOnlyStream1.Count - 1 - NLinesInBlockText
+            For CCodeBlock2 = 0 To CodeOnlyStream1.Count - NLinesInBlockText
 
                 'CompareTextLine with all the current stream line from ccodeblock1 to cline2
 
@@ -401,8 +401,9 @@ RFerror:
                     ' counts 20 and 15 and starts 5 and 8, the bound is min(14, 6) = 6.
                     tCodeTextEndOK = CodeOnlyStream.Count - 1 - CCodeBlock1
                     If tCodeTextEndOK > CodeOnlyStream1.Count - 1 - CCodeBlock2 Then tCodeTextEndOK = CodeOnlyStream1.Count - 1 - CCodeBlock2
-                    For CLine = 0 To tCodeTextEndOK
-                        If CodeOnlyStream(CCodeBlock1 + CLine) <> CodeOnlyStream1(CCodeBlock2 + CLine) Then
+                    For CLine = 0 To tCodeTextEndOK + 1
+                        ' Past the last line of either stream the run ends as at a differing line.
+                        If CLine > tCodeTextEndOK OrElse CodeOnlyStream(CCodeBlock1 + CLine) <> CodeOnlyStream1(CCodeBlock2 + CLine) Then
                             ' A run is recorded only when it is at least NLinesInBlockText lines
                             ' long, and it covers lines CCodeBlock1 through CCodeBlock1 + CLine -
                             ' 1.
@@ -435,13 +436,13 @@ RFerror:
         On Error GoTo RFerror
 
         'compare streams
-        For CCodeBlock1 = 0 To CodeOnlyStream.Count - 1 - NLinesInBlockText
+        For CCodeBlock1 = 0 To CodeOnlyStream.Count - NLinesInBlockText
 
             'Initial the tStart1
             tStart1 = 0
 
             'Compare Stream with all the following streams
-            For CCodeBlock2 = CCodeBlock1 + NLinesInBlockText To CodeOnlyStream.Count - 1 - NLinesInBlockText
+            For CCodeBlock2 = CCodeBlock1 + NLinesInBlockText To CodeOnlyStream.Count - NLinesInBlockText
 
                 'CompareTextLine with all the current stream line from ccodeblock1 to cline2
 
@@ -449,8 +450,8 @@ RFerror:
 
                     tCodeTextEndOK = CodeOnlyStream.Count - 1 - CCodeBlock1
                     If tCodeTextEndOK > CodeOnlyStream.Count - 1 - CCodeBlock2 Then tCodeTextEndOK = CodeOnlyStream.Count - 1 - CCodeBlock2
-                    For CLine = 0 To tCodeTextEndOK
-                        If CodeOnlyStream(CCodeBlock1 + CLine) <> CodeOnlyStream(CCodeBlock2 + CLine) Then
+                    For CLine = 0 To tCodeTextEndOK + 1
+                        If CLine > tCodeTextEndOK OrElse CodeOnlyStream(CCodeBlock1 + CLine) <> CodeOnlyStream(CCodeBlock2 + CLine) Then
                             If CLine >= NLinesInBlockText Then
                                 tCopyTextStream = ""
                                 For CCode = CCodeBlock1 To CCodeBlock1 + CLine - 1

@@ -6,6 +6,8 @@ Namespace ColorCode
             Dim html As String = New HtmlFormatter().GetHtmlString(sourceCode, language)
             html = html.Replace("color:#000000;", "color:Black;").Replace("background-color:#FFFFFF;", "background-color:White;")
             html = html.Replace("color:#008000;", "color:Green;")
+            ' 1.x left apostrophes as they are, so a VB comment reads the same as in the source.
+            html = html.Replace("&#39;", "'")
             Return html.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
         End Function
     End Class
