@@ -170,11 +170,13 @@ Err_Renamed:
     ''' Shows the main menu's solution commands at the position, running the same handlers.
     ''' </summary>
     Friend Sub ShowTabPageContextMenu(ByVal position As Point)
-        Dim menu As New ContextMenuStrip
+        SolutionMenu.Items.Clear()
         For Each source As ToolStripMenuItem In New ToolStripMenuItem() {MDIJalribex.mnuAddProject, MDIJalribex.mnuAddFolder, MDIJalribex.MnuAddFile, MDIJalribex.MnuFileList, MDIJalribex.MnuFindDuplicateCode, MDIJalribex.mnuCloseSolution}
             Dim command As ToolStripMenuItem = source
-            menu.Items.Add(command.Text, command.Image, Sub(sender As Object, e As EventArgs) command.PerformClick()).Enabled = command.Enabled
+            SolutionMenu.Items.Add(command.Text, command.Image, Sub(sender As Object, e As EventArgs) command.PerformClick()).Enabled = command.Enabled
         Next
-        menu.Show(treeView1, position)
+        SolutionMenu.Show(treeView1, position)
     End Sub
+
+    Friend ReadOnly SolutionMenu As New ContextMenuStrip
 End Class

@@ -9,6 +9,10 @@ Public Class code_viewer
     Friend WithEvents SplitContainer1 As New SplitContainer
     Friend WithEvents WebBrowser1 As New WebBrowser
     Friend WithEvents WebBrowser2 As New WebBrowser
+    ''' <summary>
+    ''' The page each browser was given last.
+    ''' </summary>
+    Friend ReadOnly Pages As New Dictionary(Of WebBrowser, String)
 
     Public Sub New()
         SplitContainer1.Dock = DockStyle.Fill
@@ -32,7 +36,8 @@ Public Class code_viewer
             html.Append(line)
         Next
         browser.Tag = StrLine
-        browser.DocumentText = html.ToString
+        Pages(browser) = html.ToString
+        browser.DocumentText = Pages(browser)
     End Sub
 
     Private Sub Browser_DocumentCompleted(ByVal sender As Object, ByVal e As WebBrowserDocumentCompletedEventArgs) Handles WebBrowser1.DocumentCompleted, WebBrowser2.DocumentCompleted

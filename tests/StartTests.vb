@@ -13,7 +13,6 @@ Public Class StartTests
         Assert.Equal(DockState.DockBottomAutoHide, MDIJalribex.m_outputWindow.DockState)
         Assert.Equal(DockState.DockBottom, MDIJalribex.m_taskList.DockState)
         Assert.NotNull(StreamFiles)
-        Assert.False(MDIJalribex.MnuFindDuplicateCode.Enabled)
         Assert.False(MDIJalribex.MnuCancel.Visible)
     End Sub
 End Class

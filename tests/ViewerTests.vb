@@ -1,0 +1,38 @@
+Imports System.Reflection
+
+<Collection("App")>
+Public Class ViewerTests
+
+    ''' <summary>
+    ''' Selects the row and runs the window's own double-click handler.
+    ''' </summary>
+    Friend Shared Sub DoubleClickRow(ByVal window As Form, ByVal list As ListView, ByVal row As Integer)
+        list.SelectedIndices.Clear()
+        list.Items(row).Selected = True
+        window.GetType().GetMethod("ListView1_DoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(window, {list, EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub TaskListRowOpensTheFileAndItsAnchorShowsTheNextPlaceOfTheBlock()
+        DuplicateCodeTests.Defaults()
+        MDIJalribex.ReadSolution(DuplicateCodeTests.MakeSolution())
+        FindDuplicatCode()
+        DoubleClickRow(MDIJalribex.m_taskList, MDIJalribex.m_taskList.ListView1, 2)
+
+        Dim viewer As code_viewer = CType(MDIJalribex.dockPanel.ActiveDocument, code_viewer)
+        Assert.Equal("A.vb", viewer.FileName)
+        Assert.Equal("4", viewer.WebBrowser1.Tag)
+        Assert.Contains("window.external.ViewResults(0,3,1,0)", viewer.Pages(viewer.WebBrowser1))
+        Assert.True(viewer.SplitContainer1.Panel2Collapsed)
+
+        CType(viewer.WebBrowser1.ObjectForScripting, ScriptInterface).ViewResults(0, 3, 1, 2)
+        Assert.False(viewer.SplitContainer1.Panel2Collapsed)
+        Assert.Contains("window.external.ViewResults(1,2,1,2)", viewer.Pages(viewer.WebBrowser2))
+        Assert.Equal("5", viewer.WebBrowser2.Tag)
+        Assert.Equal("Remove Split", MDIJalribex.MnuSplit.Text)
+
+        MDIJalribex.MnuSplit.PerformClick()
+        Assert.True(viewer.SplitContainer1.Panel2Collapsed)
+        Assert.False(MDIJalribex.tbrBtnSplit.Checked)
+    End Sub
+End Class
