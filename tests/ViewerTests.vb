@@ -7,6 +7,8 @@ Public Class ViewerTests
     ''' Selects the row and runs the window's own double-click handler.
     ''' </summary>
     Friend Shared Sub DoubleClickRow(ByVal window As Form, ByVal list As ListView, ByVal row As Integer)
+        ' An auto-hidden window's list has no handle yet, and Mono selects only in a created list.
+        Dim handle As IntPtr = list.Handle
         list.SelectedIndices.Clear()
         list.Items(row).Selected = True
         window.GetType().GetMethod("ListView1_DoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(window, {list, EventArgs.Empty})
