@@ -200,9 +200,11 @@ Module Jalribex_global
 
     Function FileID(ByVal FileName As String) As Integer
         Dim CFile As Integer
-        ' Returns 0 both for the first file and when no name matches.
+        ' Returns 0 both for the first file and when no name matches. Full paths are compared,
+        ' so a name joined with backslashes matches the same file joined with the platform's
+        ' separator.
         For CFile = 0 To StreamFiles.Count - 1
-            If FileName = StreamFiles(CFile).Name Then
+            If Path.GetFullPath(FileName) = Path.GetFullPath(StreamFiles(CFile).Name) Then
                 FileID = CFile
                 Exit For
             End If
