@@ -37,4 +37,18 @@ Public Class ViewerTests
         Assert.True(viewer.SplitContainer1.Panel2Collapsed)
         Assert.False(MDIJalribex.tbrBtnSplit.Checked)
     End Sub
+
+    <Fact>
+    Public Sub SolutionExplorerDoubleClickOpensAFileOnce()
+        DuplicateCodeTests.Defaults()
+        MDIJalribex.ReadSolution(DuplicateCodeTests.MakeSolution())
+        Dim explorer As SolutionExplorer = MDIJalribex.m_solutionExplorer
+        explorer.treeView1.SelectedNode = explorer.treeView1.Nodes(0).Nodes(1).Nodes(1)
+        For i As Integer = 1 To 2
+            explorer.GetType().GetMethod("treeView1_DoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(explorer, {explorer.treeView1, EventArgs.Empty})
+        Next
+        Dim viewer As code_viewer = CType(AppFixture.Documents().Single(), code_viewer)
+        Assert.Equal("C.vb", viewer.FileName)
+        Assert.Equal(String.Concat(StreamFiles(2).HtmlStream.Cast(Of String)), viewer.Pages(viewer.WebBrowser1))
+    End Sub
 End Class
