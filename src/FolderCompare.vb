@@ -33,10 +33,13 @@ Module FolderCompare
 
         Dim sourceFiles As List(Of String) = RelativeFiles(sFolder)
         Dim destFiles As List(Of String) = RelativeFiles(dFolder)
+        ' The lists keep the folders' order; the sets answer which side holds a file.
+        Dim sourceSet As New HashSet(Of String)(sourceFiles)
+        Dim destSet As New HashSet(Of String)(destFiles)
         For Each StrFile As String In sourceFiles
             Dim info As New FolderFileInfo
             info.FileName = StrFile
-            If destFiles.Contains(StrFile) Then
+            If destSet.Contains(StrFile) Then
                 info.FileState = CompareFiles(New FileInfo(sFolder & StrFile), New FileInfo(dFolder & StrFile))
             Else
                 info.FileState = FolderFileStates.InFolder1
@@ -46,7 +49,7 @@ Module FolderCompare
         Next
         For Each StrFile As String In destFiles
             If blnCanceled Then Exit For
-            If Not sourceFiles.Contains(StrFile) Then
+            If Not sourceSet.Contains(StrFile) Then
                 mFolderFileList.Add(New FolderFileInfo With {.FileName = StrFile, .FileState = FolderFileStates.InFolder2})
             End If
         Next
