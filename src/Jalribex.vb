@@ -537,11 +537,12 @@ Public Class ClsFiles
 
                             ' Example: x = 1 ' set highlights as x = 1 and a span holding ' set;
                             ' that text is cut from the line, leaving x = 1.
-                            strComment = strSplits(1).Replace("</span>", "")
+                            strComment = System.Net.WebUtility.HtmlDecode(strSplits(1).Replace("</span>", ""))
+                            If Not BlnMatchCase Then strComment = LCase(strComment)
                             StrCodeOnlyCompare = strFullLine.Replace(strComment, "")
                             CodeOnlyStream.Add(StrCodeOnlyCompare.Trim)
                         Else
-                            CodeOnlyStream.Add(strFullLine)
+                            CodeOnlyStream.Add(strFullLine.Trim)
                         End If
                         CodeOnlyLineNo.Add(iSpan)
                     End If

@@ -78,11 +78,15 @@ Public Class DuplicateCodeTests
     End Sub
 
     <Fact>
-    Public Sub TwoIdenticalFilesAreReported()
+    Public Sub FilesAlikeButForTrailingCommentsAreReportedWhole()
         Defaults()
         Dim folder As String = AppFixture.NewFolder()
-        File.WriteAllText(Path.Combine(folder, "One.vb"), Block("same", 20))
-        File.WriteAllText(Path.Combine(folder, "Two.vb"), Block("same", 20))
+        Dim lines() As String = Block("same", 20).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+        lines(4) = "    " & lines(4)
+        File.WriteAllLines(Path.Combine(folder, "One.vb"), lines)
+        lines(4) &= " ' note"
+        lines(11) &= " ' Set Value < ""10"""
+        File.WriteAllLines(Path.Combine(folder, "Two.vb"), lines)
         MDIJalribex.OpenDirectory(folder)
         FindDuplicatCode()
         Assert.Equal({"One.vb|1|20|Block#0", "Two.vb|1|20|Block#0"}, Rows(MDIJalribex.m_taskList.ListView1).OrderBy(Function(r) r).ToArray())
