@@ -58,6 +58,7 @@ Module FolderCompare
         MDIJalribex.m_outputWindow.LoadListTable_FileStatics()
         updatemenu()
         MDIJalribex.m_outputWindow.Show(MDIJalribex.dockPanel)
+        MDIJalribex.m_outputWindow.Pane.Activate()
     End Sub
 
     Private Function RelativeFiles(ByVal StrFolder As String) As List(Of String)

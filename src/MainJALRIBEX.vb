@@ -216,6 +216,8 @@ Public Class MainJALRIBEX
 
     Private Sub mnuViewOutput_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuViewOutput.Click
         m_outputWindow.Show(dockPanel)
+        ' Show leaves an auto-hidden window hidden; activating its pane slides it out.
+        m_outputWindow.Pane.Activate()
     End Sub
 
     Private Sub mnuViewTaskList_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuViewTaskList.Click

@@ -1,6 +1,6 @@
 ' Stand-in for the DockPanelSuite theme packages, which no registry serves here: a plain theme
-' that draws a pane's tabs and caption and the tabs of auto-hidden windows, so that documents and
-' docked windows can be shown.
+' that draws a pane's tabs and caption and the tabs of auto-hidden windows, and lays out the window
+' they slide out in, so that documents and docked windows can be shown.
 Imports System.Drawing.Drawing2D
 Imports WeifenLuo.WinFormsUI.Docking
 
@@ -12,7 +12,7 @@ Namespace Jalribex.UI.Docking
             Dim defaults As DockPanelExtender = New DockPanel().Theme.Extender
             With Extender
                 .AutoHideStripFactory = New AutoHideStripFactory()
-                .AutoHideWindowFactory = defaults.AutoHideWindowFactory
+                .AutoHideWindowFactory = New AutoHideWindowFactory()
                 .DockIndicatorFactory = defaults.DockIndicatorFactory
                 .DockOutlineFactory = defaults.DockOutlineFactory
                 .DockPaneFactory = defaults.DockPaneFactory
@@ -46,6 +46,32 @@ Namespace Jalribex.UI.Docking
             Public Function CreateAutoHideStrip(ByVal panel As DockPanel) As AutoHideStripBase Implements DockPanelExtender.IAutoHideStripFactory.CreateAutoHideStrip
                 Return New PlainAutoHideStrip(panel)
             End Function
+        End Class
+
+        Private Class AutoHideWindowFactory
+            Implements DockPanelExtender.IAutoHideWindowFactory
+            Public Function CreateAutoHideWindow(ByVal panel As DockPanel) As DockPanel.AutoHideWindowControl Implements DockPanelExtender.IAutoHideWindowFactory.CreateAutoHideWindow
+                Return New PlainAutoHideWindow(panel)
+            End Function
+        End Class
+
+        ''' <summary>
+        ''' The window an auto-hidden content slides out in. The package's own lays out none of
+        ''' its panes, which stay 1 pixel wide; here the active pane fills the displaying part.
+        ''' </summary>
+        Private Class PlainAutoHideWindow
+            Inherits DockPanel.AutoHideWindowControl
+
+            Public Sub New(ByVal panel As DockPanel)
+                MyBase.New(panel)
+            End Sub
+
+            Protected Overrides Sub OnLayout(ByVal levent As LayoutEventArgs)
+                For Each pane As Control In Controls
+                    If TypeOf pane Is DockPane Then pane.Bounds = If(pane Is ActivePane, DisplayingRectangle, Rectangle.Empty)
+                Next
+                MyBase.OnLayout(levent)
+            End Sub
         End Class
 
         ''' <summary>

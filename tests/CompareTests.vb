@@ -49,6 +49,10 @@ Public Class CompareTests
         Dim newer As ListViewItem = rows.Cast(Of ListViewItem).First(Function(r) r.Text.EndsWith("newer1.txt"))
         Assert.Equal("Different (" & sFolder & " is more recent)", newer.SubItems(1).Text)
         Assert.Equal(Color.Red, newer.BackColor)
+        ' The auto-hidden Output window slides out with its list filling it.
+        Dim list As ListView = MDIJalribex.m_outputWindow.ListView1
+        Assert.Same(MDIJalribex.m_outputWindow, MDIJalribex.dockPanel.ActiveAutoHideContent)
+        Assert.True(list.Visible AndAlso list.Width = MDIJalribex.dockPanel.Width AndAlso list.Height > MDIJalribex.dockPanel.Height \ 8, list.Size.ToString)
 
         BlnIncludeSubFolder_Diff = False
         CompareDirectories()
