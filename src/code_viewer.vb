@@ -7,8 +7,8 @@ Public Class code_viewer
 
     Public FileName As String
     Friend WithEvents SplitContainer1 As New SplitContainer
-    Friend WithEvents WebBrowser1 As New WebBrowser
-    Friend WithEvents WebBrowser2 As New WebBrowser
+    Friend WithEvents WebBrowser1 As WebBrowser = New EnginelessWebBrowser
+    Friend WithEvents WebBrowser2 As WebBrowser = New EnginelessWebBrowser
     ''' <summary>
     ''' The page each browser was given last.
     ''' </summary>

@@ -39,6 +39,21 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
+    Public Sub DialogsOpenAfterAViewerIsClosed()
+        DuplicateCodeTests.Defaults()
+        MDIJalribex.ReadSolution(DuplicateCodeTests.MakeSolution())
+        MDIJalribex.ShowContentForStream(StreamFiles(0).Name, "", True)
+        MDIJalribex.ShowContentForStream(StreamFiles(1).Name, "", True)
+        MDIJalribex.mnuFileClose.PerformClick()
+        Dim viewer As code_viewer = CType(AppFixture.Documents().Single(), code_viewer)
+        ' As ShowDialog does while a dialog is open.
+        MDIJalribex.Enabled = False
+        MDIJalribex.Enabled = True
+        Assert.Equal("B.vb", viewer.FileName)
+        Assert.Equal(String.Concat(StreamFiles(1).HtmlStream.Cast(Of String)), viewer.Pages(viewer.WebBrowser1))
+    End Sub
+
+    <Fact>
     Public Sub SolutionExplorerDoubleClickOpensAFileOnce()
         DuplicateCodeTests.Defaults()
         MDIJalribex.ReadSolution(DuplicateCodeTests.MakeSolution())
