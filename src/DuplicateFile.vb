@@ -16,12 +16,12 @@ Module DuplicateFile
 
     ''' <summary>
     ''' Multiplies each limit by its unit. For example, minFileSize 5 with minFileSizeUnit 1024
-    ''' gives 5120.
+    ''' gives 5120; a maximum of Long.MaxValue, meaning none, stays Long.MaxValue in any unit.
     ''' </summary>
     Public Function ParseMinMaxSizes() As Long()
 
         Dim minSize As Long = minFileSize * minFileSizeUnit
-        Dim maxSize As Long = maxFileSize * maxFileSizeUnit
+        Dim maxSize As Long = If(maxFileSize = Long.MaxValue, Long.MaxValue, maxFileSize * maxFileSizeUnit)
         Return New Long() {minSize, maxSize}
 
     End Function

@@ -33,7 +33,7 @@ Public Class FileListComparer
         ' The folder is lowercased first, so m_FirstFolder matches only in lowercase.
         If fileInfoA(4).ToLower().Contains(m_FirstFolder) Then Return -1
         If fileInfoB(4).ToLower().Contains(m_FirstFolder) Then Return 1
-        Return s(3).CompareTo(s1(3))
+        Return s.CompareTo(s1)
     End Function
 
     Public Shared Function FileSizeComparer(fileA As System.IO.FileInfo, fileB As System.IO.FileInfo) As Integer

@@ -23,8 +23,7 @@ Public Class ListViewGroupSorter
             ' Long.Parse throws when a column 1 header is not integer text.
             Dim first As Long = Long.Parse(CType(x, ListViewGroup).Header)
             Dim second As Long = Long.Parse(CType(y, ListViewGroup).Header)
-            ' True converts to -1 here, so this gives 1 when first >= second and 0 otherwise.
-            result = -1 * (first >= second)
+            result = first.CompareTo(second)
         End If
         ' If the order is ascending then exit this function.
         If m_SortOrder = SortOrder.Ascending Then

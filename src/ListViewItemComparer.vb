@@ -28,8 +28,7 @@ Public Class ListViewItemComparer
 
             Dim FirstSize As Int64 = CLng([Long].Parse(DirectCast(x, ListViewItem).SubItems(m_Column).Text))
             Dim SecondSize As Int64 = CLng([Long].Parse((DirectCast(y, ListViewItem).SubItems(m_Column).Text)))
-            ' True converts to -1, so this gives 1 when FirstSize >= SecondSize, else 0.
-            Return -1 * (FirstSize >= SecondSize)
+            Return FirstSize.CompareTo(SecondSize)
         End If
 
         If m_Column = 0 OrElse m_Column = 4 OrElse m_Column = 2 Then
@@ -37,6 +36,6 @@ Public Class ListViewItemComparer
         End If
         Dim FirstSize1 As Int64 = CLng([Long].Parse(DirectCast(x, ListViewItem).SubItems(m_Column).Text))
         Dim SecondSize1 As Int64 = CLng([Long].Parse((DirectCast(y, ListViewItem).SubItems(m_Column).Text)))
-        Return -1 * (FirstSize1 <= SecondSize1) ' si A<B ret 1
+        Return SecondSize1.CompareTo(FirstSize1)
     End Function
 End Class

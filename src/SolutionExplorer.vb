@@ -12,6 +12,7 @@ Public Class SolutionExplorer
 
         ' Mirrors the window's right-to-left layout onto the tree.
         treeView1.RightToLeftLayout = Me.RightToLeftLayout
+        MyBase.OnRightToLeftLayoutChanged(e)
 
     End Sub
     ''' <summary>
@@ -31,8 +32,8 @@ Public Class SolutionExplorer
             End If
 
             For Each theFile As ClsFiles In Project1
-                If e.Node.Name = theFile.FileName Then
-                    If e.Node.FullPath = m_solution.Name + "\" + Project1.Name + "\" + theFile.FileName Then
+                If e.Node.Name = theFile.Name Then
+                    If e.Node.FullPath = m_solution.Name + "\" + Project1.FileName + "\" + theFile.FileName Then
                         Project1.CurrentIndex = Project1.IndexOf(theFile)
                         m_solution.CurrentIndex = m_solution.IndexOf(Project1)
                         Exit Sub
@@ -113,7 +114,7 @@ Err_Renamed:
         If treeView1.Nodes.Count = 0 Then
             treeView1.Nodes.Add(m_solution.Name, (m_solution.Name))
         ElseIf Not treeView1.Nodes.ContainsKey(m_solution.Name) Then
-            treeView1.Nodes.Add(m_solution.Name, (m_solution.FileName))
+            treeView1.Nodes.Add(m_solution.Name, (m_solution.Name))
         End If
         For Each theProject As ClsProjects In m_solution
             strProjectPath = theProject.Name
@@ -156,6 +157,7 @@ Err_Renamed:
 
         Return
 Err_Renamed:
+        treeView1.EndUpdate()
         JalribexError()
 
     End Sub

@@ -161,19 +161,21 @@ LineError:
         ListView1.Items.Clear()
         deleteSelectedFileToolStripMenuItem.Visible = True
         BlnLoadingTableFirstTime = True
+        filesToDelete = New List(Of ListViewItem)()
 
         FormatAddFilesToLV() 'THIS PROCESS IS TIME CONSUMING
         MDIJalribex.ToolStripStatusLabel1.Text = "Organizing File Groups"
-        If UpdateCounters(-1, "") Then Exit Sub
+        If UpdateCounters(-1, "") Then BlnLoadingTableFirstTime = False : Exit Sub
         groupOrganize()
         ' The flag must be cleared before fillDeletableItems runs, or that call would exit at once
-        ' and leave filesToDelete unset.
+        ' and leave filesToDelete empty.
         BlnLoadingTableFirstTime = False
 
         fillDeletableItems()
 
         Exit Sub
 LineError:
+        BlnLoadingTableFirstTime = False
         JalribexError()
     End Sub
 
@@ -360,6 +362,7 @@ LineError:
 
         MDIJalribex.ToolStripStatusLabel1.Text = ""
         BlnLoadingTableFirstTime = False
+        fillDeletableItems()
         ListView1.ResumeLayout()
     End Sub
 

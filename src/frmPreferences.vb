@@ -4,7 +4,7 @@ Public Class frmPreferences
 
 
     Private Sub Options_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.CmboNLinesInBlockText.SelectedItem = CStr(NLinesInBlockText)
+        Me.CmboNLinesInBlockText.Text = CStr(NLinesInBlockText)
         Me.ChkIncludeComments.Checked = BlnIncludeComments
         Me.ChkMatchCase.Checked = BlnMatchCase
         Me.ChkIncludeSubFolder.Checked = BlnIncludeSubFolder
@@ -41,9 +41,8 @@ Public Class frmPreferences
         ' Any error jumps to L0 with the dialog still open. Globals assigned before the failing
         ' line keep their new values, but nothing is saved.
         On Error GoTo L0
-        ' Only a picked list item counts. Typed text leaves SelectedItem as Nothing, which CInt
-        ' turns into 0.
-        NLinesInBlockText = CInt(Me.CmboNLinesInBlockText.SelectedItem)
+        ' A picked list item or a typed number counts; typed text that is not a number jumps to L0.
+        NLinesInBlockText = CInt(Me.CmboNLinesInBlockText.Text)
         BlnIncludeComments = Me.ChkIncludeComments.Checked
         BlnMatchCase = Me.ChkMatchCase.Checked
         StrFileExtensions = Me.TxtFileExtensions.Text
@@ -83,8 +82,8 @@ Public Class frmPreferences
 
         If Me.nmMin.Value >= 0 Then minFileSize = CLng(Fix(Me.nmMin.Value))
 
-        ' When nmMax is 0, the previous maxFileSize is kept, including Long.MaxValue.
-        If Me.nmMax.Value > 0 Then maxFileSize = CLng(Fix(Me.nmMax.Value))
+        ' When nmMax is 0, there is no maximum: maxFileSize becomes Long.MaxValue.
+        If Me.nmMax.Value > 0 Then maxFileSize = CLng(Fix(Me.nmMax.Value)) Else maxFileSize = Long.MaxValue
 
         If Me.rdbMUnit.Checked Then : maxFileSizeUnit = 1
         ElseIf Me.rdbMKilo.Checked Then : maxFileSizeUnit = 1024

@@ -57,12 +57,22 @@ Public Class DuplicateFileTests
         Assert.Same(report.Group, rows.First(Function(r) r.Text = "copy of report.pdf").Group)
         Assert.Equal(2, MDIJalribex.m_taskList.ListView1.CheckedItems.Count)
 
+        ' A load cancelled before its rows are listed leaves nothing to delete, not the last run's checks.
+        Dim deleteAll As MethodInfo = GetType(TaskList).GetMethod("DeleteAllToRecycleBin", BindingFlags.NonPublic Or BindingFlags.Instance)
+        blnCanceled = True
+        MDIJalribex.m_taskList.LoadListTable_DuplicatedFiles()
+        blnCanceled = False
+        deleteAll.Invoke(MDIJalribex.m_taskList, Nothing)
+        Assert.True(rows.All(Function(r) File.Exists(Path.Combine(r.SubItems(4).Text, r.Text))))
+        finder.TbrBnFindDuplicateFiles.PerformClick()
+        rows = MDIJalribex.m_taskList.ListView1.Items.Cast(Of ListViewItem).ToList()
+
         ' Unchecking one copy leaves one to delete; the menu command's confirmation is passed over.
         Dim unchecked As ListViewItem = rows.Where(Function(r) r.Checked).First()
         unchecked.Checked = False
         Dim deleted As ListViewItem = rows.Where(Function(r) r.Checked).Single()
         Assert.StartsWith("1 duplicate files of total size", MDIJalribex.ToolStripStatusLabel1.Text)
-        GetType(TaskList).GetMethod("DeleteAllToRecycleBin", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(MDIJalribex.m_taskList, Nothing)
+        deleteAll.Invoke(MDIJalribex.m_taskList, Nothing)
         Assert.False(File.Exists(Path.Combine(deleted.SubItems(4).Text, deleted.Text)))
         Assert.True(deleted.Font.Strikeout)
         Assert.True(File.Exists(Path.Combine(unchecked.SubItems(4).Text, unchecked.Text)))
@@ -76,5 +86,7 @@ Public Class DuplicateFileTests
         minFileSize = 5 : minFileSizeUnit = 1024
         maxFileSize = 2 : maxFileSizeUnit = 1024 * 1024
         Assert.Equal({5120L, 2097152L}, ParseMinMaxSizes())
+        maxFileSize = Long.MaxValue
+        Assert.Equal({5120L, Long.MaxValue}, ParseMinMaxSizes())
     End Sub
 End Class

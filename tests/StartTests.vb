@@ -30,20 +30,22 @@ Public Class StartTests
     <Fact>
     Public Sub PreferencesSavedWithOkAreReadBackAtTheNextStart()
         Init_Preference()
+        maxFileSize = 5
         Dim before() As Object = {NLinesInBlockText, BlnIncludeComments, NMaxNoOfFile, tDifflevel, BlnBinary, minFileSize, minFileSizeUnit}
         SavePreferences(Sub(frm)
-                            frm.CmboNLinesInBlockText.SelectedItem = "10"
+                            frm.CmboNLinesInBlockText.Text = "12"
                             frm.ChkIncludeComments.Checked = Not BlnIncludeComments
                             frm.TxtMaxNoOfFile.Text = "77"
                             CType(frm.Controls.Find("rbMedium", True)(0), RadioButton).Checked = True
                             CType(frm.Controls.Find("chkBinary", True)(0), CheckBox).Checked = True
                             CType(frm.Controls.Find("nmMin", True)(0), NumericUpDown).Value = 3
                             CType(frm.Controls.Find("rdbLKilo", True)(0), RadioButton).Checked = True
+                            CType(frm.Controls.Find("nmMax", True)(0), NumericUpDown).Value = 0
                         End Sub)
-        NLinesInBlockText = 0 : NMaxNoOfFile = 0 : tDifflevel = 0 : BlnBinary = False : minFileSize = 0 : minFileSizeUnit = 0
+        NLinesInBlockText = 0 : NMaxNoOfFile = 0 : tDifflevel = 0 : BlnBinary = False : minFileSize = 0 : minFileSizeUnit = 0 : maxFileSize = 0
         Init_Preference()
-        Dim after() As Object = {NLinesInBlockText, BlnIncludeComments, NMaxNoOfFile, tDifflevel, BlnBinary, minFileSize, minFileSizeUnit}
-        Assert.Equal(New Object() {10, Not CBool(before(1)), 77, Jalribex.DifferenceEngine.DiffEngineLevel.Medium, True, 3L, 1024}, after)
+        Dim after() As Object = {NLinesInBlockText, BlnIncludeComments, NMaxNoOfFile, tDifflevel, BlnBinary, minFileSize, minFileSizeUnit, maxFileSize}
+        Assert.Equal(New Object() {12, Not CBool(before(1)), 77, Jalribex.DifferenceEngine.DiffEngineLevel.Medium, True, 3L, 1024, Long.MaxValue}, after)
 
         ' Preferences opened on the earlier values and saved put them back.
         NLinesInBlockText = CInt(before(0)) : BlnIncludeComments = CBool(before(1)) : NMaxNoOfFile = CInt(before(2))

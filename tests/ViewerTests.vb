@@ -58,6 +58,11 @@ Public Class ViewerTests
         DuplicateCodeTests.Defaults()
         MDIJalribex.ReadSolution(DuplicateCodeTests.MakeSolution())
         Dim explorer As SolutionExplorer = MDIJalribex.m_solutionExplorer
+        ' Selecting a file makes it its project's current file and the project current.
+        explorer.treeView1.SelectedNode = explorer.treeView1.Nodes(0).Nodes(1).Nodes(0)
+        Assert.Equal(0, m_solution(1).CurrentIndex)
+        explorer.treeView1.SelectedNode = explorer.treeView1.Nodes(0).Nodes(0).Nodes(0)
+        Assert.Equal(0, m_solution.CurrentIndex)
         explorer.treeView1.SelectedNode = explorer.treeView1.Nodes(0).Nodes(1).Nodes(1)
         For i As Integer = 1 To 2
             explorer.GetType().GetMethod("treeView1_DoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(explorer, {explorer.treeView1, EventArgs.Empty})
