@@ -185,7 +185,7 @@ Public Class ClsSolution
                     ' in dir, Name becomes dir\App\App.vbproj and FileName App.vbproj.
                     m_Project.Name = System.IO.Path.GetDirectoryName(tbSolutionFilePath) & "\" & m_Project.ProjParts(1).Trim.Trim(Chr(34))
                     m_Project.FileName = System.IO.Path.GetFileName(m_Project.Name)
-                    m_Project.FilePath = System.IO.Path.GetDirectoryName(m_Project.FileName)
+                    m_Project.FilePath = System.IO.Path.GetDirectoryName(m_Project.Name)
                     m_Project.ProjExt = System.IO.Path.GetExtension(m_Project.FileName)
                     If m_Project.ProjExt = ".vbproj" Or m_Project.ProjExt = ".csproj" Or m_Project.ProjExt = ".vcproj" Or m_Project.ProjExt = ".vcxproj" Then
 
@@ -197,8 +197,11 @@ Public Class ClsSolution
                         Add(m_Project)
 
 
+                    Else
+                        Remove(m_Project)
                     End If
-
+                Else
+                    Remove(m_Project)
                 End If
 
             End If
@@ -209,6 +212,7 @@ Public Class ClsSolution
 
         Return
 Err_Renamed:
+        If File IsNot Nothing Then File.Close()
         JalribexError()
     End Sub
 End Class
@@ -393,7 +397,7 @@ Public Class ClsProjects
             ' Both sides end in a semicolon so only whole extensions match: with ".vb;.cs", ".cs;"
             ' is found but ".c;" is not. Case is ignored.
             Dim strExt2 As String = LCase(StrFileExtensions & ";")
-            If strExt2.Contains((System.IO.Path.GetExtension(strExt1) & ";")) Then
+            If System.IO.Path.GetExtension(strExt1) <> "" AndAlso strExt2.Contains((System.IO.Path.GetExtension(strExt1) & ";")) Then
                 If strExt1.EndsWith(".designer.vb") Or strExt1.EndsWith(".designer.cs") Then
                     tempFile.FindDuplicatCode = BlnIncludeDesignerFile
                 Else
@@ -562,6 +566,7 @@ Public Class ClsFiles
         HtmlStream(HtmlStream.Count - 1) &= ("</pre></div>")
         Return
 Err_Renamed:
+        If objStreamReader IsNot Nothing Then objStreamReader.Close()
         JalribexError()
     End Sub
 End Class

@@ -115,25 +115,28 @@ Module Jalribex_global
         Dim line As String
         Dim Version As Double
 
-        Dim stmReader As System.IO.FileStream = New System.IO.FileStream(tbSolutionFilePath, IO.FileMode.Open)
+        Dim stmReader As System.IO.FileStream = New System.IO.FileStream(FileName, IO.FileMode.Open)
         Dim sr As StreamReader = New StreamReader(CType(stmReader, Stream))
-        Do While sr.EndOfStream() = False
-            line = sr.ReadLine()
-            If Trim(line).StartsWith("Microsoft Visual Studio Solution File, Format Version") Then
-                ' Index 54 skips the 53-character prefix and the space after it. Parsing with
-                ' en-US reads "." as the decimal point under any culture.
-                Version = CDbl(Double.Parse(line.Substring(54), System.Globalization.CultureInfo.GetCultureInfo("en-US")))
-                Exit Do
-            End If
-            innerLoopCount = innerLoopCount + 1
-            ' Only the first three lines are checked; if the header is not among them, the result
-            ' is 0.
-            If innerLoopCount > 2 Then
-                Exit Do
-            End If
-        Loop
-        sr.Close()
-        stmReader.Close()
+        Try
+            Do While sr.EndOfStream() = False
+                line = sr.ReadLine()
+                If Trim(line).StartsWith("Microsoft Visual Studio Solution File, Format Version") Then
+                    ' Index 54 skips the 53-character prefix and the space after it. Parsing with
+                    ' en-US reads "." as the decimal point under any culture.
+                    Version = CDbl(Double.Parse(line.Substring(54), System.Globalization.CultureInfo.GetCultureInfo("en-US")))
+                    Exit Do
+                End If
+                innerLoopCount = innerLoopCount + 1
+                ' Only the first three lines are checked; if the header is not among them, the
+                ' result is 0.
+                If innerLoopCount > 2 Then
+                    Exit Do
+                End If
+            Loop
+        Finally
+            sr.Close()
+            stmReader.Close()
+        End Try
         Return Version
     End Function
 
@@ -377,6 +380,8 @@ Module Jalribex_global
 RFerror:
 
         Call JalribexError()
+        BlnProcessMode = False
+        updatemenu()
 
     End Sub
 
@@ -594,6 +599,7 @@ RFerror:
                 tmsl.tbrBtnSplit.Text = tmsl.MnuSplit.Text
             Else
                 tmsl.MnuSplit.Enabled = False
+                tmsl.tbrBtnSplit.Enabled = False
             End If
         End If
 
@@ -643,7 +649,7 @@ RFerror:
         End If
 
         If ActionMode = ActionModeList.FindDuplicateCode Then
-            MDIJalribex.ToolStripStatusLabel2.Text = "File: " & iCurrentfile + 1 & "/" & StreamFiles.Count
+            MDIJalribex.ToolStripStatusLabel2.Text = "File: " & iCurrentfile & "/" & StreamFiles.Count
             NMaxCounter = StreamFiles.Count
         ElseIf ActionMode = ActionModeList.CompareDirectories Then
             MDIJalribex.ToolStripStatusLabel2.Text = "Files: " & iCurrentfile
@@ -824,7 +830,7 @@ RFerror:
         StrExtensions = LCase(StrFileExtensions & ";")
         ' A ";" is appended to both sides so that an extension matches only a whole list
         ' entry. For example, ".c;" is not found in ".cs;.vb;".
-        If StrExtensions.Contains(Path.GetExtension(tmpStr) & ";") Then
+        If Path.GetExtension(tmpStr) <> "" AndAlso StrExtensions.Contains(Path.GetExtension(tmpStr) & ";") Then
             ' Designer files are added only when BlnIncludeDesignerFile is set.
             If tmpStr.EndsWith(".designer.vb") Or tmpStr.EndsWith(".designer.cs") Then
                 blnFind = BlnIncludeDesignerFile

@@ -19,7 +19,7 @@ Public Class DuplicateCodeTests
 
     ''' <summary>
     ''' A solution of two projects: One\A.vb and Two\B.vb share a 20-line block, and Two\C.vb
-    ''' holds a 22-line block twice.
+    ''' holds a 22-line block twice, the second time up to its last line.
     ''' </summary>
     Friend Shared Function MakeSolution() As String
         Dim folder As String = AppFixture.NewFolder()
@@ -28,7 +28,7 @@ Public Class DuplicateCodeTests
         Dim shared20 As String = Block("shared", 20)
         File.WriteAllText(Path.Combine(folder, "One", "A.vb"), Block("a", 3) & shared20 & Block("aa", 2))
         File.WriteAllText(Path.Combine(folder, "Two", "B.vb"), Block("b", 2) & shared20 & Block("bb", 4))
-        File.WriteAllText(Path.Combine(folder, "Two", "C.vb"), Block("self", 22) & "middle = 0" & vbCrLf & Block("self", 22) & "tail = 0" & vbCrLf)
+        File.WriteAllText(Path.Combine(folder, "Two", "C.vb"), Block("self", 22) & "middle = 0" & vbCrLf & Block("self", 22))
         Dim sln As String = Path.Combine(folder, "Two.sln")
         File.WriteAllText(sln, vbCrLf & "Microsoft Visual Studio Solution File, Format Version 12.00" & vbCrLf & "# Visual Studio 15" & vbCrLf &
             "Project(""{F184B08F-C81C-45F6-A57F-5ABD9991F28F}"") = ""One"", ""One\One.vbproj"", ""{11111111-1111-1111-1111-111111111111}""" & vbCrLf & "EndProject" & vbCrLf &
@@ -70,7 +70,7 @@ Public Class DuplicateCodeTests
         MDIJalribex.ReadSolution(MakeSolution())
         MDIJalribex.MnuFindDuplicateCode.PerformClick()
 
-        Assert.Equal({"A.vb|25|25|20", "B.vb|26|26|20", "C.vb|46|46|44"}, Rows(MDIJalribex.m_outputWindow.ListView1))
+        Assert.Equal({"A.vb|25|25|20", "B.vb|26|26|20", "C.vb|45|45|44"}, Rows(MDIJalribex.m_outputWindow.ListView1))
         Assert.Equal({"C.vb|1|22|Block#0", "C.vb|24|45|Block#0", "A.vb|4|23|Block#1", "B.vb|3|22|Block#1"}, Rows(MDIJalribex.m_taskList.ListView1))
         Assert.Contains("<span style='background-color: #C0C0C0' title = 'Find Duplicate Code'>", StreamFiles(1).HtmlStream(2))
         Assert.Contains("window.external.ViewResults(1,2,1,0)", StreamFiles(1).HtmlStream(2))

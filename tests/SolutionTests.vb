@@ -41,6 +41,7 @@ Public Class SolutionTests
         File.WriteAllText(Path.Combine(folder, "Top.vb"), "x = 1")
         File.WriteAllText(Path.Combine(folder, "Form1.Designer.vb"), "x = 1")
         File.WriteAllText(Path.Combine(folder, "notes.txt"), "x = 1")
+        File.WriteAllText(Path.Combine(folder, "Makefile"), "x = 1")
         File.WriteAllText(Path.Combine(folder, "sub", "Deep.java"), "x = 1;")
         File.WriteAllText(Path.Combine(folder, "sub", "Page.js"), "x = 1;")
 
