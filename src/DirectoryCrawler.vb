@@ -6,7 +6,7 @@ Imports System.IO
 ''' </summary>
 Public Class DirectoryCrawler
 
-    Public Event FolderChaged(ByVal sender As Object, ByVal e As EventArgs)
+    Public Event FolderChanged(ByVal sender As Object, ByVal e As EventArgs)
     Public Event FoldersDone(ByVal sender As Object, ByVal e As EventArgs)
 
     Private ReadOnly m_Folders As New List(Of String)
@@ -54,7 +54,7 @@ Public Class DirectoryCrawler
     ''' </summary>
     Private Function Walk(ByVal StrFolder As String, ByVal patterns() As String, ByVal minSize As Long, ByVal maxSize As Long) As Boolean
         m_CurrentFolder = StrFolder
-        RaiseEvent FolderChaged(Me, EventArgs.Empty)
+        RaiseEvent FolderChanged(Me, EventArgs.Empty)
         If UpdateCounters(-1) Then Return True
         Try
             For Each pattern As String In patterns

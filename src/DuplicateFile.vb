@@ -59,7 +59,7 @@ Module DuplicateFile
         alFiles = New List(Of String())
         DCSearch = New DirectoryCrawler()
         firstFolder = DCSearch.PathOne.ToLower
-        AddHandler DCSearch.FolderChaged, AddressOf DCSearch_FolderChanged
+        AddHandler DCSearch.FolderChanged, AddressOf DCSearch_FolderChanged
         AddHandler DCSearch.FoldersDone, AddressOf DCSearch_FoldersDone
         MDIJalribex.ToolStripStatusLabel1.Text = "Searching Directories"
         ' The list is loaded as soon as Crawl returns, so this relies on the crawl and hashing
@@ -157,7 +157,7 @@ Module DuplicateFile
     Private Function SameSize(ByVal filesToCompare() As FileInfo) As FileInfo()
 
         Dim upperIndex As Integer = filesToCompare.Length
-        Dim arr As New List(Of Long)
+        Dim uniqueSizes As New List(Of Long)
         Dim filesWithSameSize() As FileInfo
         Dim tbl As New Hashtable
 
@@ -172,15 +172,15 @@ Module DuplicateFile
         Dim d As DictionaryEntry
         For Each d In tbl
             If CInt(Fix(d.Value)) = 1 Then
-                arr.Add(CLng(Fix(d.Key)))
+                uniqueSizes.Add(CLng(Fix(d.Key)))
             End If
         Next
         ' Each unique size stands for exactly one file, so the result length is the input length
         ' minus that count. Three files with one unique size give two slots.
-        ReDim filesWithSameSize(upperIndex - arr.Count - 1)
+        ReDim filesWithSameSize(upperIndex - uniqueSizes.Count - 1)
         Dim j As Integer = 0
         For i As Integer = 0 To upperIndex - 1
-            If Not arr.Contains(filesToCompare(i).Length) Then
+            If Not uniqueSizes.Contains(filesToCompare(i).Length) Then
                 filesWithSameSize(j) = filesToCompare(i)
                 j += 1
             End If
@@ -212,7 +212,7 @@ Module DuplicateFile
     Private Sub clearNonDuplicates()
 
 
-        Dim sameSign As New List(Of String)
+        Dim uniqueSigns As New List(Of String)
         Dim sizecol As Integer = 5
         Dim maxRows As Integer = alFiles.Count
         Dim tbl As New Hashtable
@@ -227,7 +227,7 @@ Module DuplicateFile
         Dim d As DictionaryEntry
         For Each d In tbl
             If CInt(Fix(d.Value)) = 1 Then
-                sameSign.Add(CStr(d.Key))
+                uniqueSigns.Add(CStr(d.Key))
             End If
         Next
 
@@ -242,7 +242,7 @@ Module DuplicateFile
 
             filesStruct = alFiles(i)
 
-            If Not sameSign.Contains(filesStruct(3)) Then
+            If Not uniqueSigns.Contains(filesStruct(3)) Then
                 For j As Integer = 0 To sizecol - 1
                     filesInDups(i, j) = filesStruct(j)
                 Next
@@ -271,7 +271,7 @@ End Module
 Public Class FileInfoEventArgs
     Inherits EventArgs
     Private m_Progress As Integer = 0
-    Private m_HoleProgress As Integer = 0
+    Private m_TotalProgress As Integer = 0
     Private m_CurrentFile As String = String.Empty
     Private m_Items() As String
     Private m_FileSize As Long = 0
@@ -298,7 +298,7 @@ Public Class FileInfoEventArgs
 
     Public ReadOnly Property TotalProgress() As Integer
         Get
-            Return m_HoleProgress
+            Return m_TotalProgress
         End Get
     End Property
     Public ReadOnly Property CurrentFile() As String
@@ -327,7 +327,7 @@ Public Class FileInfoEventArgs
     ''' Nothing throws on Length.
     ''' </summary>
     Public Sub New(ByVal Items() As String, ByVal TotalProgress As Integer)
-        m_HoleProgress = TotalProgress
+        m_TotalProgress = TotalProgress
         m_Items = New String(Items.Length - 1) {}
         Items.CopyTo(m_Items, 0)
     End Sub

@@ -321,7 +321,7 @@ Public Class ClsProjects
         End Set
     End Property
     Private m_ProblemType As ProblemTypes
-    Public Property ClsFiles() As ProblemTypes
+    Public Property ProblemType() As ProblemTypes
         Get
             Return m_ProblemType
         End Get

@@ -86,7 +86,6 @@ Public Class OutputWindow
 
         Dim i As Integer
         Dim itmX As ListViewItem
-        Dim sStatus As String = ""
         itmX = New ListViewItem
 
 
@@ -126,29 +125,29 @@ Public Class OutputWindow
         ListView1.Columns.Add(New ColHeader("File", 350, HorizontalAlignment.Left, True))
         ListView1.Columns.Add(New ColHeader("Status", 600, HorizontalAlignment.Left, True))
 
-        Dim sStatcus As String = ""
+        Dim sStatus As String = ""
         Dim fInfo As FolderFileInfo
         For Each fInfo In mFolderFileList
             Select Case fInfo.FileState
                 Case FolderFileStates.InFolder1
                     ' The "Only in " prefix is matched by the double-click handler to skip
                     ' comparing.
-                    sStatcus = "Only in (" & sFolder & ")"
+                    sStatus = "Only in (" & sFolder & ")"
                 Case FolderFileStates.InFolder2
-                    sStatcus = "Only in (" & dFolder & ")"
+                    sStatus = "Only in (" & dFolder & ")"
                 Case FolderFileStates.NewerFolder1
-                    sStatcus = "Different (" & sFolder & " is more recent)"
+                    sStatus = "Different (" & sFolder & " is more recent)"
                 Case FolderFileStates.NewerFolder2
-                    sStatcus = "Different (" & dFolder & " is more recent)"
+                    sStatus = "Different (" & dFolder & " is more recent)"
                 Case FolderFileStates.InBothFolders
-                    sStatcus = "In both directories"
+                    sStatus = "In both directories"
                 Case FolderFileStates.Identical
-                    sStatcus = "Identical content"
+                    sStatus = "Identical content"
             End Select
 
-            itmX = New ListViewItem(New String() {fInfo.FileName, sStatcus})
+            itmX = New ListViewItem(New String() {fInfo.FileName, sStatus})
             ' Both "newer" states begin with "Different", so this test colours every changed file.
-            If sStatcus.StartsWith("Different") Then itmX.BackColor = Color.Red
+            If sStatus.StartsWith("Different") Then itmX.BackColor = Color.Red
             ListView1.Items.Add(itmX)
         Next
 

@@ -7,7 +7,7 @@ Public NotInheritable Class frmSplash1
     ''' <summary>
     ''' The value is 4000 ms, so the closing wait runs four seconds from Load.
     ''' </summary>
-    Private Const Three_SECs As Short = 4000 'Delay in milliseconds
+    Private Const Four_SECs As Short = 4000 'Delay in milliseconds
     Private Start As Integer 'Starting time
 
     ''' <summary>
@@ -51,7 +51,7 @@ Public NotInheritable Class frmSplash1
         End If
         ' DoEvents keeps the window painting and answering input while the loop spins. If 4000 ms
         ' have already passed since Load, it does not loop.
-        Do While TimeGetTime <= Start + Three_SECs
+        Do While TimeGetTime <= Start + Four_SECs
             System.Windows.Forms.Application.DoEvents()
         Loop
         ' Clearing Tag makes any later close skip the wait.
