@@ -1,7 +1,9 @@
+Imports Jalribex.DifferenceEngine
+
 Module BasStart
 
     ''' <summary>
-    ''' The same list is repeated as literals in Init_Preference, so change all three together.
+    ''' The code extensions Init_Preference falls back to.
     ''' </summary>
     Public Const DefaultFileExtensions As String = ".vb;.vc;.php;.bas;.ashx;.asax;.aspx;.aspx.cs;.aspx.vb;.html;.xml;.css;.hxx;.cxx;.h;.frm;.cls;.ps1;.js;.java"
 
@@ -20,7 +22,7 @@ Module BasStart
         NLinesInBlockText = GetPrivateSetting("Preference", "NLinesInBlockText", 20)
         BlnIncludeComments = GetPrivateSetting("Preference", "BlnIncludeComments", False)
         BlnMatchCase = GetPrivateSetting("Preference", "BlnMatchCase", False)
-        StrFileExtensions = GetPrivateSetting("Preference", "StrFileExtensions", ".vb;.vc;.php;.bas;.ashx;.asax;.aspx;.aspx.cs;.aspx.vb;.html;.xml;.css;.hxx;.cxx;.h;.frm;.cls;.ps1;.js;.java")
+        StrFileExtensions = GetPrivateSetting("Preference", "StrFileExtensions", DefaultFileExtensions)
         ' These entries use the "*.ext" wildcard form and end with a semicolon, unlike the ".ext"
         ' list above.
         StrFileExtensions_DuplicateFile = GetPrivateSetting("Preference", "StrFileExtensions_DuplicateFile", "*.pdf;*.doc;*.html;*.jpg;*.png;*.bmp;")
@@ -29,7 +31,7 @@ Module BasStart
         BlnIncludeSubFolder = GetPrivateSetting("Preference", "BlnIncludeSubFolder", True)
         BlnIncludeSubFolder_Diff = GetPrivateSetting("Preference", "BlnIncludeSubFolder_Diff", True)
         BlnBinary = GetPrivateSetting("Preference", "BlnBinary", False)
-        tDifflevel = GetPrivateSetting("Preference", "tDifflevel", 0)
+        tDifflevel = GetPrivateSetting("Preference", "tDifflevel", DiffEngineLevel.Fast)
         minFileSize = GetPrivateSetting("Preference", "minFileSize", 0)
         maxFileSize = GetPrivateSetting("Preference", "maxFileSize", Long.MaxValue)
         minFileSizeUnit = GetPrivateSetting("Preference", "minFileSizeUnit", 1)
@@ -43,7 +45,7 @@ Err_Renamed:
         NLinesInBlockText = 20
         BlnIncludeComments = False
         BlnMatchCase = False
-        StrFileExtensions = ".vb;.vc;.php;.bas;.ashx;.asax;.aspx;.aspx.cs;.aspx.vb;.html;.xml;.css;.hxx;.cxx;.h;.frm;.cls;.ps1;.js;.java"
+        StrFileExtensions = DefaultFileExtensions
         StrFileExtensions_DuplicateFile = "*.pdf;*.doc;*.html;*.jpg;*.png;*.bmp;"
         ' This path sets 200, while the read above passes 1000.
         NMaxNoOfFile = 200
@@ -51,7 +53,7 @@ Err_Renamed:
         BlnIncludeSubFolder = True
         BlnIncludeSubFolder_Diff = True
         BlnBinary = False
-        tDifflevel = False
+        tDifflevel = DiffEngineLevel.Fast
         minFileSize = 0
         maxFileSize = Long.MaxValue
         minFileSizeUnit = 1

@@ -253,9 +253,9 @@ Handler:
         With ObjFrm
             ' A minimized state is never saved, and a maximized one keeps the earlier normal
             ' bounds. Restoring from maximized then returns to the last normal size.
-            If Not .WindowState = 1 Then 'Minimized
+            If Not .WindowState = FormWindowState.Minimized Then
                 SavePrivateSetting(StrSection, "WindowState", .WindowState)
-                If Not .WindowState = 2 Then 'Maximized
+                If Not .WindowState = FormWindowState.Maximized Then
                     SavePrivateSetting(StrSection, "MainLeft", .Left)
                     SavePrivateSetting(StrSection, "MainTop", .Top)
                     SavePrivateSetting(StrSection, "MainWidth", .Width)
@@ -269,7 +269,7 @@ Handler:
             ' With nothing saved the window opens maximized. Bounds not found keep the form's
             ' current values.
             .WindowState = GetPrivateSetting(StrSection, "WindowState", System.Windows.Forms.FormWindowState.Maximized)
-            If Not .WindowState = 2 Then 'Maximized
+            If Not .WindowState = FormWindowState.Maximized Then
                 .Left = GetPrivateSetting(StrSection, "MainLeft", .Left)
                 .Top = GetPrivateSetting(StrSection, "MainTop", .Top)
                 .Width = GetPrivateSetting(StrSection, "MainWidth", .Width)
