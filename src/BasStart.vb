@@ -7,9 +7,6 @@ Module BasStart
     ''' </summary>
     Public Const DefaultFileExtensions As String = ".vb;.vc;.php;.bas;.ashx;.asax;.aspx;.aspx.cs;.aspx.vb;.html;.xml;.css;.hxx;.cxx;.h;.frm;.cls;.ps1;.js;.java"
 
-    Private i As Short
-    Private j As Short
-
     ' splash screen..
     Public frmSplash As New frmSplash1
 
@@ -61,7 +58,6 @@ Err_Renamed:
     End Sub
 
     Public Sub RunFile(ByVal StrPrjFileName As String)
-        Dim Valstr As Object
         ' This check runs before Trim, so a name of only spaces reaches ReadSolution as an empty
         ' string.
         If StrPrjFileName = "" Then Exit Sub
@@ -78,9 +74,7 @@ Err_Renamed:
             StrPrjFileName = Left(StrPrjFileName, Len(StrPrjFileName) - 1)
         End If
 
-        Valstr = StrPrjFileName
-
-        MDIJalribex.ReadSolution(CStr(Valstr))
+        MDIJalribex.ReadSolution(StrPrjFileName)
     End Sub
 
 End Module

@@ -32,7 +32,7 @@ Module DuplicateFile
         blnCanceled = False
         MDIJalribex.UseWaitCursor = True
 
-        ActionMode = (ActionModeList.FindDuplicateFile)
+        ActionMode = ActionModeList.FindDuplicateFile
         BlnProcessMode = True
         updatemenu()
 
@@ -41,7 +41,6 @@ Module DuplicateFile
         Dim maxSize As Long = minMaxSizes(1)
 
         MDIJalribex.ToolStripStatusLabel1.Text = "Listing Selected Directories:"
-        m_Path = New List(Of String)
         m_Path = MDIJalribex.frmFindDuplicatFile.TreeViewExplorer1.SelectedPath
         If m_Path.Count = 0 And blnCanceled = False Then
             If Not blnCanceled Then
@@ -165,14 +164,14 @@ Module DuplicateFile
             If Not tbl.Contains(f.Length) Then
                 tbl.Add(f.Length, 1)
             Else
-                tbl(f.Length) = CInt(Fix(tbl(f.Length))) + 1
+                tbl(f.Length) = CInt(tbl(f.Length)) + 1
             End If
         Next
 
         Dim d As DictionaryEntry
         For Each d In tbl
-            If CInt(Fix(d.Value)) = 1 Then
-                uniqueSizes.Add(CLng(Fix(d.Key)))
+            If CInt(d.Value) = 1 Then
+                uniqueSizes.Add(CLng(d.Key))
             End If
         Next
         ' Each unique size stands for exactly one file, so the result length is the input length
@@ -217,16 +216,16 @@ Module DuplicateFile
         Dim maxRows As Integer = alFiles.Count
         Dim tbl As New Hashtable
         For Each arr As String() In alFiles
-            If Not tbl.Contains(CStr(arr(3))) Then
-                tbl.Add(CStr(arr(3)), 1)
+            If Not tbl.Contains(arr(3)) Then
+                tbl.Add(arr(3), 1)
             Else
-                tbl(CStr(arr(3))) = CInt(Fix(tbl(CStr(arr(3))))) + 1
+                tbl(arr(3)) = CInt(tbl(arr(3))) + 1
             End If
 
         Next
         Dim d As DictionaryEntry
         For Each d In tbl
-            If CInt(Fix(d.Value)) = 1 Then
+            If CInt(d.Value) = 1 Then
                 uniqueSigns.Add(CStr(d.Key))
             End If
         Next
@@ -235,7 +234,7 @@ Module DuplicateFile
         ' Holds one row per input row. Dropped rows stay Nothing and are skipped on rebuild, so
         ' values A, A, B keep rows 0 and 1.
         Dim filesInDups As String(,) = New String(alFiles.Count - 1, sizecol - 1) {}
-        Dim filesStruct As String() = New String(sizecol - 1) {}
+        Dim filesStruct As String()
 
 
         For i As Integer = 0 To maxRows - 1

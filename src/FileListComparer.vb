@@ -12,9 +12,6 @@ Public Class FileListComparer
 
         If x Is Nothing AndAlso y Is Nothing Then Return 0
 
-        Dim l As Long = DirectCast(x, System.IO.FileInfo).Length
-        Dim l1 As Long = DirectCast(y, System.IO.FileInfo).Length
-
         Return DirectCast(x, System.IO.FileInfo).Length.CompareTo(DirectCast(y, System.IO.FileInfo).Length)
     End Function
 

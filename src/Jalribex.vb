@@ -338,10 +338,8 @@ Public Class ClsProjects
     ''' Returns False when the file is missing, when UpdateCounters cancels, or after an error goes
     ''' to JalribexError; True only once every Compile item is read.
     ''' </summary>
-    Function loadfile(ByVal File1 As String) As Boolean
+    Function loadfile(ByVal file As String) As Boolean
         On Error GoTo Err_Renamed
-        Dim file As String
-        file = File1
 
         Dim xmlProjectDoc As Xml.XmlDocument
         Dim xnlNode As Xml.XmlNode
@@ -500,16 +498,12 @@ Public Class ClsFiles
         Dim strFullLine As String
         Dim stream1 As StreamReader = New StreamReader(objStreamReader)
 
-        Dim br As BinaryReader = New BinaryReader(objStreamReader)
-
 
         Dim StrCodeOnlyCompare As String
         Dim strHtmlLine As String
         Dim iSpan As Integer = 0
         Dim strSplits() As String
         Dim lineSpan() As String = {"<span style=" & Chr(34) & "color:Green;" & Chr(34) & ">"}
-        Dim strLine As Collections.Specialized.StringCollection = New Collections.Specialized.StringCollection
-        iSpan = 0
         Do While stream1.Peek() >= 0
             strFullLine = stream1.ReadLine()
             iSpan = iSpan + 1

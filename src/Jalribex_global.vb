@@ -116,14 +116,14 @@ Module Jalribex_global
         Dim Version As Double
 
         Dim stmReader As System.IO.FileStream = New System.IO.FileStream(FileName, IO.FileMode.Open)
-        Dim sr As StreamReader = New StreamReader(CType(stmReader, Stream))
+        Dim sr As StreamReader = New StreamReader(stmReader)
         Try
             Do While sr.EndOfStream() = False
                 line = sr.ReadLine()
                 If Trim(line).StartsWith("Microsoft Visual Studio Solution File, Format Version") Then
                     ' Index 54 skips the 53-character prefix and the space after it. Parsing with
                     ' en-US reads "." as the decimal point under any culture.
-                    Version = CDbl(Double.Parse(line.Substring(54), System.Globalization.CultureInfo.GetCultureInfo("en-US")))
+                    Version = Double.Parse(line.Substring(54), System.Globalization.CultureInfo.GetCultureInfo("en-US"))
                     Exit Do
                 End If
                 innerLoopCount = innerLoopCount + 1
@@ -218,8 +218,8 @@ Module Jalribex_global
         Dim tt As String
         Dim tta() As String
         Const CodeBlocks = "<span style='background-color: #C0C0C0' title = 'Find Duplicate Code'>"
-        Dim CCodeBlock1, CCodeBlock2, CLineCount, CLine, tCBF, tCBT, tCBlineF, tCBlineT, CStrLocation, tCcodeBlock As Integer
-        Dim tStrLocation, tbuff() As String
+        Dim CCodeBlock1, CLineCount, CLine, tCBlineF, tCBlineT, CStrLocation, tCcodeBlock As Integer
+        Dim tbuff() As String
 
         On Error GoTo RFerror
 
@@ -341,15 +341,14 @@ Module Jalribex_global
                         If Not (StreamFiles(CStrLocation).AnalyzeResults(tCcodeBlock - 1).Contains("[CodeBlock]" & tt)) Then
                             StreamFiles(CStrLocation).AnalyzeResults(tCcodeBlock - 1) &= "[CodeBlock]" & tt
                         End If
-                        tStrLocation = "<span style='background-color: #C0C0C0' title = 'Find Duplicate Code'>"
                         ' Turns the line-number label into an anchor that calls
                         ' window.external.ViewResults with the file, the block start, the block
                         ' index and the offset within the block.
                         StreamFiles(CStrLocation).HtmlStream(tCcodeBlock - 1) = StreamFiles(CStrLocation).HtmlStream(tCcodeBlock - 1).Replace("<span style='color: #2B91AF;'>" & Trim(Str(tCcodeBlock)) & "</span> ", "<span style='color: #2B91AF;'' id='" & Trim(Str(tCcodeBlock)) & "'><a href='#" & Trim(Str(tCcodeBlock)) & "' onClick='window.external.ViewResults(" & CStrLocation & "," & tCBlineF & "," & CCodeBlock1 & "," & CLine - tCBlineF & ")'>" & Trim(Str(tCcodeBlock)) & "</a></span> ")
                         ' Each line is wrapped in the grey span only once, even when several
                         ' blocks cover it.
-                        If Not StreamFiles(CStrLocation).HtmlStream(tCcodeBlock - 1).Contains(tStrLocation) Then
-                            StreamFiles(CStrLocation).HtmlStream(tCcodeBlock - 1) = tStrLocation & StreamFiles(CStrLocation).HtmlStream(tCcodeBlock - 1) & "</span>"
+                        If Not StreamFiles(CStrLocation).HtmlStream(tCcodeBlock - 1).Contains(CodeBlocks) Then
+                            StreamFiles(CStrLocation).HtmlStream(tCcodeBlock - 1) = CodeBlocks & StreamFiles(CStrLocation).HtmlStream(tCcodeBlock - 1) & "</span>"
                         End If
                     Next
                     ' Adds the number of lines in this location. For example, the location "2,5,9"
@@ -387,7 +386,7 @@ RFerror:
 
 
     Public Sub CompareTwoStreams(ByVal ICurrentfile As Integer, ByVal ICurrentfile1 As Integer, ByVal CodeOnlyStream As System.Collections.Specialized.StringCollection, ByVal CodeOnlyStream1 As System.Collections.Specialized.StringCollection, ByVal CodeOnlyHash As List(Of Integer), ByVal CodeOnlyHash1 As List(Of Integer))
-        Dim CCodeBlock1, CCodeBlock2, CLineS, CLine, tCodeTextEndOK, tStart1, LastCodeTextEndOK, CCode, tt As Integer
+        Dim CCodeBlock1, CCodeBlock2, CLine, tCodeTextEndOK, tStart1, CCode As Integer
         Dim tCopyTextStream As String
 
         On Error GoTo RFerror
@@ -438,7 +437,7 @@ RFerror:
     End Sub
 
     Public Sub CompareSelfStream(ByVal ICurrentfile As Integer, ByVal CodeOnlyStream As System.Collections.Specialized.StringCollection, ByVal CodeOnlyHash As List(Of Integer))
-        Dim CCodeBlock1, CCodeBlock2, CLineS, CLine, tCodeTextEndOK, tStart1, LastCodeTextEnd, CCode, tt As Integer
+        Dim CCodeBlock1, CCodeBlock2, CLine, tCodeTextEndOK, tStart1, CCode As Integer
         Dim tCopyTextStream As String
         On Error GoTo RFerror
 
@@ -525,7 +524,6 @@ RFerror:
 
     Private Sub AddCopyofTextBlock(ByVal CopyTextStream As String, ByVal ICurrentfile As Integer, ByVal ICodeTextStart As Integer, ByVal ICodeTextEnd As Integer, ByVal ICurrentfile1 As Integer, ByVal ICodeTextStart1 As Integer, ByVal ICodeTextEnd1 As Integer)
         Dim CCodeBlock As Integer
-        Dim tt() As String
         On Error GoTo RFerror
 
         ' Blocks are keyed by their exact text, so every copy of the same lines gathers into one
@@ -611,7 +609,6 @@ RFerror:
         tmsl.ToolStripStatusLabel1.Text = ""
         tmsl.ToolStripStatusLabel2.Text = ""
 
-        tmsl = Nothing
         System.Windows.Forms.Application.DoEvents()
     End Sub
 
@@ -805,7 +802,6 @@ RFerror:
 
     'get all the files from the directory
     Public Sub AddFilesFromDirectory(ByVal m_Directory As String)
-        Dim msg As String
         On Error GoTo RFerror
 
         ' Only files directly in this folder are read; subfolders are not searched.

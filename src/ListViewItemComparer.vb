@@ -26,16 +26,16 @@ Public Class ListViewItemComparer
                 Return [String].Compare(DirectCast(x, ListViewItem).SubItems(m_Column).Text, DirectCast(y, ListViewItem).SubItems(m_Column).Text)
             End If
 
-            Dim FirstSize As Int64 = CLng([Long].Parse(DirectCast(x, ListViewItem).SubItems(m_Column).Text))
-            Dim SecondSize As Int64 = CLng([Long].Parse((DirectCast(y, ListViewItem).SubItems(m_Column).Text)))
+            Dim FirstSize As Int64 = [Long].Parse(DirectCast(x, ListViewItem).SubItems(m_Column).Text)
+            Dim SecondSize As Int64 = [Long].Parse(DirectCast(y, ListViewItem).SubItems(m_Column).Text)
             Return FirstSize.CompareTo(SecondSize)
         End If
 
         If m_Column = 0 OrElse m_Column = 4 OrElse m_Column = 2 Then
             Return -1 * [String].Compare(DirectCast(x, ListViewItem).SubItems(m_Column).Text, DirectCast(y, ListViewItem).SubItems(m_Column).Text)
         End If
-        Dim FirstSize1 As Int64 = CLng([Long].Parse(DirectCast(x, ListViewItem).SubItems(m_Column).Text))
-        Dim SecondSize1 As Int64 = CLng([Long].Parse((DirectCast(y, ListViewItem).SubItems(m_Column).Text)))
+        Dim FirstSize1 As Int64 = [Long].Parse(DirectCast(x, ListViewItem).SubItems(m_Column).Text)
+        Dim SecondSize1 As Int64 = [Long].Parse(DirectCast(y, ListViewItem).SubItems(m_Column).Text)
         Return SecondSize1.CompareTo(FirstSize1)
     End Function
 End Class

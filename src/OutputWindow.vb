@@ -86,7 +86,6 @@ Public Class OutputWindow
 
         Dim i As Integer
         Dim itmX As ListViewItem
-        itmX = New ListViewItem
 
 
         If ActionMode = ActionModeList.FindDuplicateCode Then

@@ -56,8 +56,6 @@ Err_Renamed:
         ' With no selected node this raises an error, which goes to JalribexError.
         If treeView1.SelectedNode.Name = m_solution.Name Then Exit Sub
         For Each theProject As ClsProjects In m_solution
-            Dim Projectname As String
-            Projectname = theProject.Name
             If treeView1.SelectedNode.Name = theProject.Name Then Exit Sub
             For Each theFile As ClsFiles In theProject
                 ' File nodes are keyed by the file's full Name, as UpdateExplorerTreeView adds
@@ -106,25 +104,23 @@ Err_Renamed:
     ''' </summary>
     Public Sub UpdateExplorerTreeView()
         Dim intIcon As Integer
-        Dim strProjectPath As String
         On Error GoTo Err_Renamed
         If m_solution Is Nothing Then Exit Sub
         Dim i As Integer
         treeView1.BeginUpdate()
         If treeView1.Nodes.Count = 0 Then
-            treeView1.Nodes.Add(m_solution.Name, (m_solution.Name))
+            treeView1.Nodes.Add(m_solution.Name, m_solution.Name)
         ElseIf Not treeView1.Nodes.ContainsKey(m_solution.Name) Then
-            treeView1.Nodes.Add(m_solution.Name, (m_solution.Name))
+            treeView1.Nodes.Add(m_solution.Name, m_solution.Name)
         End If
         For Each theProject As ClsProjects In m_solution
-            strProjectPath = theProject.Name
             If treeView1.Nodes(m_solution.Name).Nodes.Count = 0 Then
-                treeView1.Nodes(m_solution.Name).Nodes.Add(theProject.Name, (theProject.FileName), 1, 1)
+                treeView1.Nodes(m_solution.Name).Nodes.Add(theProject.Name, theProject.FileName, 1, 1)
 
             Else
 
                 If Not treeView1.Nodes(m_solution.Name).Nodes.ContainsKey(theProject.Name) Then
-                    treeView1.Nodes(m_solution.Name).Nodes.Add(theProject.Name, (theProject.FileName), 1, 1)
+                    treeView1.Nodes(m_solution.Name).Nodes.Add(theProject.Name, theProject.FileName, 1, 1)
                 End If
             End If
 
@@ -139,10 +135,10 @@ Err_Renamed:
 
 
                 If treeView1.Nodes(m_solution.Name).Nodes(theProject.Name).Nodes.Count = 0 Then
-                    treeView1.Nodes(m_solution.Name).Nodes(theProject.Name).Nodes.Add(theFile.Name, (theFile.FileName), intIcon, intIcon)
+                    treeView1.Nodes(m_solution.Name).Nodes(theProject.Name).Nodes.Add(theFile.Name, theFile.FileName, intIcon, intIcon)
                 Else
                     If Not treeView1.Nodes(m_solution.Name).Nodes(theProject.Name).Nodes.ContainsKey(theFile.Name) Then
-                        treeView1.Nodes(m_solution.Name).Nodes(theProject.Name).Nodes.Add(theFile.Name, (theFile.FileName), intIcon, intIcon)
+                        treeView1.Nodes(m_solution.Name).Nodes(theProject.Name).Nodes.Add(theFile.Name, theFile.FileName, intIcon, intIcon)
                     Else
                         i = treeView1.Nodes(m_solution.Name).Nodes(theProject.Name).Nodes.IndexOfKey(theFile.Name)
                         treeView1.Nodes(m_solution.Name).Nodes(theProject.Name).Nodes(i).SelectedImageIndex = intIcon

@@ -102,14 +102,12 @@ Public Class TaskList
         ' list.
         On Error GoTo LineError
 
-        Dim j, i, k As Integer
-        Dim GroupCount As Integer
+        Dim j As Integer
         Dim arr As String()
         Dim separator As String()
         Dim strArr As String
         Dim lvItems As ListViewItem
-        Dim subItemIndex, index, fileIndex, BlockStart, BlockEnd As Integer
-        Dim subStartingIndex As Integer
+        Dim fileIndex, BlockStart, BlockEnd As Integer
 
         clnCodeLine.Text = "Code Line"
         clnToLine.Text = "To"
@@ -118,17 +116,13 @@ Public Class TaskList
         ListView1.CheckBoxes = False
         ReDim separator(0)
         ListView1.Items.Clear()
-        lvItems = New ListViewItem()
 
-        index = 0
         For j = 0 To NRepatedCodeTextBlocks - 1
             separator(0) = ","
-            subItemIndex = -1
             For Each strArr In RepatedCodeTextBlocks(j).StreamLocation
                 ' Each location reads "file,start,end", for example "3,10,25". Empty fields are
                 ' dropped before indexing.
                 arr = strArr.Split(separator, System.StringSplitOptions.RemoveEmptyEntries)
-                subItemIndex = subItemIndex + 1
                 fileIndex = CInt(arr(0))
                 BlockStart = CInt(arr(1))
                 BlockEnd = CInt(arr(2))
@@ -142,7 +136,6 @@ Public Class TaskList
                 ListView1.Items.Add(lvItems)
 
             Next
-            subStartingIndex = subItemIndex - 1  'to avoid repetition of the last item
         Next
         groupOrganize()
         Exit Sub
@@ -325,20 +318,16 @@ LineError:
     End Sub
 
     Private Sub deleteItem(ByVal it As ListViewItem)
-        Dim fnt As Font
         ' The new font has only the Strikeout style, so a bold first-copy row loses its bold. The
         ' strikeout is the mark fillDeletableItems reads to skip the row.
-        fnt = New Font(it.Font, FontStyle.Strikeout)
-        it.Font = fnt
+        it.Font = New Font(it.Font, FontStyle.Strikeout)
         it.Checked = False
     End Sub
 
     Private Sub deleteItembyString(ByVal filename As String)
         For Each it As ListViewItem In ListView1.Items
             If it.SubItems(4).Text & "\" & it.SubItems(0).Text = filename Then
-                Dim fnt As Font
-                fnt = New Font(it.Font, FontStyle.Strikeout)
-                it.Font = fnt
+                it.Font = New Font(it.Font, FontStyle.Strikeout)
                 it.Checked = False
                 Exit Sub
             End If
@@ -370,7 +359,6 @@ LineError:
 
     Private Sub FormatAddFilesToLV()
         Dim first, duplicate As Boolean
-        Dim comparer As FileListComparer
         Dim listViewItems() As System.Windows.Forms.ListViewItem
         Dim theFilename As String()
         Dim HashString As String
@@ -378,9 +366,6 @@ LineError:
         Dim RemainingHashes As New List(Of String)
         Dim primaryFont As Font
         Dim secondaryFont As Font
-        HashString = String.Empty
-
-        comparer = New FileListComparer(firstFolder)
 
         ReDim listViewItems(0 To alFiles.Count - 1)
         indexNo = 0
@@ -421,8 +406,6 @@ LineError:
         Next theFilename
 
         addListItems(Me.ListView1, listViewItems)
-
-        listViewItems = Nothing
     End Sub
 
     Private Sub addListItems(ByVal lv As ListView, ByVal lvItems() As System.Windows.Forms.ListViewItem)
@@ -447,12 +430,11 @@ LineError:
         'color file name or bar on weighted size
 
         Dim col() As Color
-        Dim K1, K2, K3 As Long, Kb, Mb, Gb As Long
+        Dim K2, Kb, Mb As Long
 
         Kb = 1024
         Mb = Kb * Kb ' mega byte
         K2 = 100 * Mb
-        Gb = Mb * Mb 'giga byte
 
         ReDim col(3)
         col(0) = Color.LightGreen
@@ -477,7 +459,7 @@ LineError:
 
     Private Sub OpenFileWithDefaultProgramToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenFileWithDefaultProgramToolStripMenuItem.Click
         If Me.ListView1.SelectedItems.Count = 0 Then Exit Sub
-        Dim Fname As String, strFilePath As String
+        Dim strFilePath As String
         strFilePath = Me.ListView1.SelectedItems(0).SubItems(4).Text & "\" & Me.ListView1.SelectedItems(0).SubItems(0).Text
         Process.Start(strFilePath)
 

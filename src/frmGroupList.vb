@@ -40,9 +40,6 @@ Partial Public Class frmGroupList
     End Sub
 
     Private Sub CmdCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CmdCancel.Click
-        Dim OK_CLicked As Object
-
-        OK_CLicked = False
         Me.Close()
     End Sub
 
@@ -102,8 +99,7 @@ Partial Public Class frmGroupList
         clnFolder.Width = 0
 
         Dim i, C As Integer
-        Dim FileName As String = ""
-        Dim myItem As New ListViewItem()
+        Dim myItem As ListViewItem
 
         For C = 0 To StreamFiles.Count - 1
             myItem = New ListViewItem(New String() {StreamFiles.Item(C).FileName, _
