@@ -15,7 +15,7 @@ Module BasStart
     ''' already read.
     ''' </summary>
     Public Sub Init_Preference()
-        On Error GoTo Err_Renamed
+        On Error GoTo RFerror
         NLinesInBlockText = GetPrivateSetting("Preference", "NLinesInBlockText", 20)
         BlnIncludeComments = GetPrivateSetting("Preference", "BlnIncludeComments", False)
         BlnMatchCase = GetPrivateSetting("Preference", "BlnMatchCase", False)
@@ -34,7 +34,7 @@ Module BasStart
         minFileSizeUnit = GetPrivateSetting("Preference", "minFileSizeUnit", 1)
         maxFileSizeUnit = GetPrivateSetting("Preference", "maxFileSizeUnit", 1)
         Exit Sub
-Err_Renamed:
+RFerror:
 
         JalribexError()
         ' set default value.

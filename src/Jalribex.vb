@@ -121,7 +121,7 @@ Public Class ClsSolution
     ''' to JalribexError and skips the remaining steps.
     ''' </summary>
     Public Sub loadfile(ByVal File1 As String)
-        On Error GoTo Err_Renamed
+        On Error GoTo RFerror
         tbSolutionFilePath = File1
 
         VerifyVersion(GetVersion(tbSolutionFilePath))
@@ -211,7 +211,7 @@ Public Class ClsSolution
 
 
         Return
-Err_Renamed:
+RFerror:
         If File IsNot Nothing Then File.Close()
         JalribexError()
     End Sub
@@ -339,7 +339,7 @@ Public Class ClsProjects
     ''' to JalribexError; True only once every Compile item is read.
     ''' </summary>
     Function loadfile(ByVal file As String) As Boolean
-        On Error GoTo Err_Renamed
+        On Error GoTo RFerror
 
         Dim xmlProjectDoc As Xml.XmlDocument
         Dim xnlNode As Xml.XmlNode
@@ -411,7 +411,7 @@ Public Class ClsProjects
         updatemenu()
 
         Return True
-Err_Renamed:
+RFerror:
         JalribexError()
 
 
@@ -486,7 +486,7 @@ Public Class ClsFiles
     ''' than appending.
     ''' </summary>
     Public Sub loadfile()
-        On Error GoTo Err_Renamed
+        On Error GoTo RFerror
         HtmlStream = New Collections.Specialized.StringCollection
         LineNo = New List(Of Integer)
         CodeOnlyStream = New Collections.Specialized.StringCollection
@@ -559,7 +559,7 @@ Public Class ClsFiles
         HtmlStream(0) = strFinal & HtmlStream(0)
         HtmlStream(HtmlStream.Count - 1) &= ("</pre></div>")
         Return
-Err_Renamed:
+RFerror:
         If objStreamReader IsNot Nothing Then objStreamReader.Close()
         JalribexError()
     End Sub

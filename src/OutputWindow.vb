@@ -80,7 +80,7 @@ Public Class OutputWindow
     End Sub
 
     Friend Sub LoadListTable_FileStatics()
-        On Error GoTo JalribexError
+        On Error GoTo RFerror
 
         ListView1.Items.Clear()
 
@@ -151,7 +151,7 @@ Public Class OutputWindow
         Next
 
         Exit Sub
-JalribexError:
+RFerror:
         JalribexError()
     End Sub
 

@@ -20,7 +20,7 @@ Public Class SolutionExplorer
     ''' project's current item and that project becomes current.
     ''' </summary>
     Private Sub treeView1_AfterSelect(ByVal sender As Object, ByVal e As TreeViewEventArgs) Handles treeView1.AfterSelect
-        On Error GoTo Err_Renamed
+        On Error GoTo RFerror
         If e.Node Is Nothing Then Exit Sub
 
         If m_solution Is Nothing Then Exit Sub
@@ -44,14 +44,14 @@ Public Class SolutionExplorer
 
         Next
         Return
-Err_Renamed:
+RFerror:
         JalribexError()
     End Sub
 
 
 
     Private Sub treeView1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles treeView1.DoubleClick
-        On Error GoTo Err_Renamed
+        On Error GoTo RFerror
         If m_solution Is Nothing Then Exit Sub
         ' With no selected node this raises an error, which goes to JalribexError.
         If treeView1.SelectedNode.Name = m_solution.Name Then Exit Sub
@@ -87,7 +87,7 @@ Err_Renamed:
         Next
 
         Return
-Err_Renamed:
+RFerror:
         JalribexError()
 
     End Sub
@@ -104,7 +104,7 @@ Err_Renamed:
     ''' </summary>
     Public Sub UpdateExplorerTreeView()
         Dim intIcon As Integer
-        On Error GoTo Err_Renamed
+        On Error GoTo RFerror
         If m_solution Is Nothing Then Exit Sub
         Dim i As Integer
         treeView1.BeginUpdate()
@@ -152,7 +152,7 @@ Err_Renamed:
         treeView1.EndUpdate()
 
         Return
-Err_Renamed:
+RFerror:
         treeView1.EndUpdate()
         JalribexError()
 

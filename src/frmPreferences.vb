@@ -38,10 +38,11 @@ Public Class frmPreferences
     End Sub
 
     Private Sub CmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdOK.Click
-        ' Any error jumps to L0 with the dialog still open. Globals assigned before the failing
+        ' Any error jumps to RFerror with the dialog still open. Globals assigned before the failing
         ' line keep their new values, but nothing is saved.
-        On Error GoTo L0
-        ' A picked list item or a typed number counts; typed text that is not a number jumps to L0.
+        On Error GoTo RFerror
+        ' A picked list item or a typed number counts; typed text that is not a number jumps to
+        ' RFerror.
         NLinesInBlockText = CInt(Me.CmboNLinesInBlockText.Text)
         BlnIncludeComments = Me.ChkIncludeComments.Checked
         BlnMatchCase = Me.ChkMatchCase.Checked
@@ -51,7 +52,7 @@ Public Class frmPreferences
             NMaxNoOfFile = 200
         Else
             ' IsNumeric accepts text such as "2.5" (CInt gives 2) or values beyond the Integer
-            ' range, where CInt raises and jumps to L0.
+            ' range, where CInt raises and jumps to RFerror.
             NMaxNoOfFile = CInt(Me.TxtMaxNoOfFile.Text)
         End If
         If NMaxNoOfFile < 1 Then
@@ -109,7 +110,7 @@ Public Class frmPreferences
 
         Me.Close()
         Exit Sub
-L0:
+RFerror:
         JalribexError()
     End Sub
 
