@@ -14,7 +14,7 @@ Public Class FolderDiff
     ''' Returns an empty string unless the dialog is confirmed. The dialog is shared, so its
     ''' new-folder button is switched off on every call.
     ''' </summary>
-    Private Function GetFolderName() As String
+    Friend Shared Function GetFolderName() As String
         Dim f As String = String.Empty
         MDIJalribex.FolderBrowserDialog1.ShowNewFolderButton = False
         Dim r As DialogResult = MDIJalribex.FolderBrowserDialog1.ShowDialog()

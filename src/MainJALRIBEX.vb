@@ -127,18 +127,12 @@ Public Class MainJALRIBEX
         Return ""
     End Function
 
-    Private Function AskFolder() As String
-        FolderBrowserDialog1.ShowNewFolderButton = False
-        If FolderBrowserDialog1.ShowDialog(Me) = DialogResult.OK Then Return FolderBrowserDialog1.SelectedPath
-        Return ""
-    End Function
-
     Private Sub mnuOpenSolution_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuOpenSolution.Click
         RunFile(AskFile("Solution and Project Files|*.sln;*.vbproj;*.csproj;*.vcproj;*.vcxproj"))
     End Sub
 
     Private Sub mnuOpenDirectory_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuOpenDirectory.Click
-        Dim StrFolder As String = AskFolder()
+        Dim StrFolder As String = FolderDiff.GetFolderName()
         If StrFolder <> "" Then OpenDirectory(StrFolder)
     End Sub
 
@@ -148,7 +142,7 @@ Public Class MainJALRIBEX
     End Sub
 
     Private Sub mnuAddFolder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAddFolder.Click
-        Dim StrFolder As String = AskFolder()
+        Dim StrFolder As String = FolderDiff.GetFolderName()
         If StrFolder <> "" Then AddFolder(StrFolder)
     End Sub
 
